@@ -104,9 +104,8 @@ Module WinRegFuncs
 
         Try
             Dim oRegSubKey As RegistryKey = MainKey.OpenSubKey(sKey, True)
-            If (Not sKey Is Nothing) Then
-                ' Throws if the subkey has child subkeys or is missing; either case shows the
-                ' dialog.
+            If (Not oRegSubKey Is Nothing) Then
+                ' Throws if the subkey has child subkeys, which shows the dialog.
                 MainKey.DeleteSubKey(sKey, True)
                 Return True
             Else

@@ -1,0 +1,25 @@
+' The tests share one registry and one display, so they run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Closes the modal dialogs that an action shows, from a timer tick (Mono's MessageBox is a Form
+''' in Application.OpenForms), and gives each as "caption: message".
+''' </summary>
+Module Dialogs
+    Function Shown(ByVal action As Action) As List(Of String)
+        Dim closed As New List(Of String)
+        Using timer As New Timer With {.Interval = 50}
+            AddHandler timer.Tick, Sub()
+                                       For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                           If f.Modal Then
+                                               closed.Add(f.Text & ": " & f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
+                                               f.Close()
+                                           End If
+                                       Next
+                                   End Sub
+            timer.Start()
+            action()
+        End Using
+        Return closed
+    End Function
+End Module
