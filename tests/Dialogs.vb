@@ -12,7 +12,9 @@ Module Dialogs
             AddHandler timer.Tick, Sub()
                                        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
                                            If f.Modal Then
-                                               closed.Add(f.Text & ": " & f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
+                                               ' Mono's MessageBoxForm keeps its message in this field.
+                                               Dim message = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
+                                               closed.Add(f.Text & ": " & message)
                                                f.Close()
                                            End If
                                        Next
