@@ -27,7 +27,7 @@ Module WinRegFuncs
         Dim oRegSubKey As RegistryKey
 
         Try
-            oRegSubKey = MainKey.OpenSubKey(sKey, True)
+            oRegSubKey = MainKey.OpenSubKey(sKey)
 
             If oRegSubKey Is Nothing Then
                 Throw New Exception("The Registry SubKey provided doesnt exist!")
@@ -36,6 +36,7 @@ Module WinRegFuncs
             ' A missing value name makes GetValue return Nothing, so ToString throws and the error
             ' dialog is shown.
             oNameValue = oRegSubKey.GetValue(sKeyName)
+            oRegSubKey.Close()
             sKeyValue = oNameValue.ToString
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error: Reading Registry Value", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -48,7 +49,7 @@ Module WinRegFuncs
         Try
             ' CreateSubKey also opens an existing subkey, so this returns True when it is already
             ' there.
-            MainKey.CreateSubKey(sKey, KeyPermissions)
+            MainKey.CreateSubKey(sKey, KeyPermissions).Close()
             Return True
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error: Creating SubKey", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -70,6 +71,7 @@ Module WinRegFuncs
                 oRegSubKey = MainKey.CreateSubKey(sKey, RegistryKeyPermissionCheck.Default)
             End If
             oRegSubKey.SetValue(sKeyName, oNameValue, RegType)
+            oRegSubKey.Close()
             Return True
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error: Writing Registry Value", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -80,7 +82,7 @@ Module WinRegFuncs
 
     Public Function DeleteSubKeyValue(ByVal MainKey As RegistryKey, ByVal sKey As String, ByVal sKeyName As String) As Boolean
 
-        Dim oRegSubKey As RegistryKey
+        Dim oRegSubKey As RegistryKey = Nothing
 
         Try
             oRegSubKey = MainKey.OpenSubKey(sKey, True)
@@ -96,6 +98,8 @@ Module WinRegFuncs
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error: Deleting SubKey Value", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
+        Finally
+            If Not oRegSubKey Is Nothing Then oRegSubKey.Close()
         End Try
 
     End Function
@@ -105,6 +109,7 @@ Module WinRegFuncs
         Try
             Dim oRegSubKey As RegistryKey = MainKey.OpenSubKey(sKey, True)
             If (Not oRegSubKey Is Nothing) Then
+                oRegSubKey.Close()
                 ' Throws if the subkey has child subkeys, which shows the dialog.
                 MainKey.DeleteSubKey(sKey, True)
                 Return True
@@ -123,6 +128,7 @@ Module WinRegFuncs
         ' Opened read-only, so the check needs only read access.
         Dim oRegSubKey As RegistryKey = MainKey.OpenSubKey(sKey)
         If Not oRegSubKey Is Nothing Then
+            oRegSubKey.Close()
             Return True
         Else
             Return False
