@@ -22,8 +22,7 @@ Module WinRegFuncs
         Dim oNameValue As Object
         ' Stays the returned value on any failure, so callers get an empty string after the dialog
         ' rather than Nothing.
-        Dim sKeyValue As String = _
-            New String(CType("", Char()))
+        Dim sKeyValue As String = ""
         Dim oRegSubKey As RegistryKey
 
         Try
